@@ -546,7 +546,7 @@ Public Class Form1
             If (DateTime.Now.TimeOfDay.TotalSeconds - iStart) > 1 Then
                 Button10.Visible = True : My.Application.DoEvents()
             End If
-            If wordList.Contains(Words(i)) Then
+            If wordList.Contains(Words(i).ToLower()) Then
                 Words(i) = ""
                 Continue For
             End If
@@ -876,8 +876,6 @@ Public Class Form1
             .WordWrap = True
         End With
 
-        Dim ok As Short
-
         Dim reader As BinaryReader = New BinaryReader(File.Open(file9, FileMode.Open, FileAccess.Read, FileShare.Read), System.Text.Encoding.Default)
         Dim InFileLen As Integer = reader.BaseStream.Length
         Const buffersize As Integer = 10000
@@ -911,9 +909,6 @@ Public Class Form1
                 Else
                     If Len(txt) > 4 Then
                         alttext = alttext & txt & vbCrLf
-                        ' ok is set only when a run is ended by a non-printable character, and ok
-                        ' = 0 makes the result an empty string.
-                        ok = 1
                     End If
                     txt = ""
                 End If
@@ -926,7 +921,7 @@ Public Class Form1
 
         reader.Close()
 
-        ASCIIrip = If(ok = 0, "", If(alttext = "", "[no text]", alttext))
+        ASCIIrip = If(alttext = "", "[no text]", alttext)
 
         Me.Cursor = Cursors.Default
         btnStop.Enabled = False

@@ -157,6 +157,9 @@ Public Class Form1Tests
         Dim runs As Byte() = New Byte() {0, 1}.Concat(Encoding.ASCII.GetBytes("Hello world")).Concat(New Byte() {0, 65, 66, 67, 200}).ToArray()
         Assert.Equal({"Hello world"}, Lines(Show(MakeFile("runs.bin", runs))))
         Assert.Equal("Binary", CType(Ctl("StatusStrip1"), StatusStrip).Items(0).Text)
+        Dim runAtEnd As Byte() = New Byte() {0, 1}.Concat(Encoding.ASCII.GetBytes("Hello world at end")).ToArray()
+        Assert.Equal({"Hello world at end"}, Lines(Show(MakeFile("end.bin", runAtEnd))))
+        Assert.Equal({"[no text]"}, Lines(Show(MakeFile("none.bin", New Byte() {0, 1, 2, 3, &HC8, &HC9}))))
     End Sub
 
     <Fact>
@@ -191,7 +194,7 @@ Public Class Form1Tests
     Public Sub WordsCountsMostFrequentFirstWithoutStopWordsShortWordsOrDigits()
         Open()
         Assert.Equal({""}, Answer(Sub() Item("ToolStripMenuItem7").PerformClick()))
-        Show(MakeFile("words.txt", "Apple, apple and APPLE. Banana banana cherry mp3s 2024 the cat."))
+        Show(MakeFile("words.txt", "That apple, that Apple and THAT apple. Banana banana cherry mp3s 2024 the cat."))
         Item("ToolStripMenuItem7").PerformClick()
         Assert.Equal({"3  apple", "2  banana", "1  cherry"}, Lines(Ctl("RichTextBox1").Text))
     End Sub
