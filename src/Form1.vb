@@ -40,7 +40,9 @@ Public Class Form1
             .dirName = dirName2
             .Save()
         End With
-        Application.Exit()
+        ' Application.Exit raises FormClosing again, with ApplicationExitCall; Mono has no guard
+        ' against that nested call, so it is made only for a close of the window.
+        If e.CloseReason <> CloseReason.ApplicationExitCall Then Application.Exit()
     End Sub
 
     Private Sub btnAddfile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddfile.Click

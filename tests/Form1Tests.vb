@@ -225,4 +225,40 @@ Public Class Form1Tests
         Answer(Sub() Item("ToolStripMenuItem5").PerformClick(), target)
         Assert.Equal("saved words", File.ReadAllText(target))
     End Sub
+
+    <Fact>
+    Public Sub ClosingIsRefusedWhileBusyThenSavesTheFolderAndEnds()
+        Open()
+        Field("isBusy").SetValue(form, True)
+        form.Close()
+        Assert.True(form.Visible)
+        Assert.True(Field("isCancelled").GetValue(form))
+        Field("isBusy").SetValue(form, False)
+        Field("dirName2").SetValue(form, folder)
+        Dim saves As Integer = 0
+        Dim counter As SettingsSavingEventHandler =
+            Sub()
+                saves += 1
+                If saves > 2 Then Throw New InvalidOperationException("closing saves again and again")
+            End Sub
+        AddHandler Settings.SettingsSaving, counter
+        Try
+            form.Close()
+        Finally
+            RemoveHandler Settings.SettingsSaving, counter
+        End Try
+        Assert.True(form.IsDisposed)
+        Settings.Reload()
+        Assert.Equal(folder, Settings("dirName"))
+    End Sub
+
+    <Fact>
+    Public Sub ExitAskedAndAnsweredYesSavesTheFolderAndEnds()
+        Open()
+        Field("dirName2").SetValue(form, folder)
+        Assert.Equal({"Confirmation"}, Answer(Sub() Item("btnQuit").PerformClick()))
+        Assert.True(form.IsDisposed)
+        Settings.Reload()
+        Assert.Equal(folder, Settings("dirName"))
+    End Sub
 End Class
