@@ -24,11 +24,10 @@ Public Class Form1Tests
         Directory.Delete(folder, True)
     End Sub
 
-    Private Function Open() As Form1
+    Private Sub Open()
         form = New Form1()
         form.Show()
-        Return form
-    End Function
+    End Sub
 
     Private Function MakeFile(name As String, content As Byte()) As String
         Dim fileName As String = Path.Combine(folder, name)
@@ -108,7 +107,7 @@ Public Class Form1Tests
     <Fact>
     Public Sub AddFilesListsEachPathOnceWithItsFolderAsTooltip()
         Dim first As String = MakeFile("a.txt", "one")
-        Dim second As String = MakeFile("sub\b.txt".Replace("\", Path.DirectorySeparatorChar), "two")
+        Dim second As String = MakeFile(Path.Combine("sub", "b.txt"), "two")
         Open()
         AddFiles(first, second)
         AddFiles(first)
