@@ -7,15 +7,11 @@ Public Class HexBox
     Private Const BytesPerLine As Integer = 16
     Private ReadOnly scrollBar As New VScrollBar()
     Private provider As DynamicFileByteProvider
-    Private showLineInfo As Boolean
-    Private showStringView As Boolean
-    Private showScrollBar As Boolean
 
     Public Sub New()
         SetStyle(ControlStyles.OptimizedDoubleBuffer Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.ResizeRedraw, True)
         BackColor = SystemColors.Window
         scrollBar.Dock = DockStyle.Right
-        scrollBar.Visible = False
         AddHandler scrollBar.ValueChanged, Sub() Invalidate()
         Controls.Add(scrollBar)
     End Sub
@@ -27,34 +23,10 @@ Public Class HexBox
     Public Property ShadowSelectionColor As Color
 
     Public Property LineInfoVisible As Boolean
-        Get
-            Return showLineInfo
-        End Get
-        Set(value As Boolean)
-            showLineInfo = value
-            Invalidate()
-        End Set
-    End Property
 
     Public Property StringViewVisible As Boolean
-        Get
-            Return showStringView
-        End Get
-        Set(value As Boolean)
-            showStringView = value
-            Invalidate()
-        End Set
-    End Property
 
     Public Property VScrollBarVisible As Boolean
-        Get
-            Return showScrollBar
-        End Get
-        Set(value As Boolean)
-            showScrollBar = value
-            scrollBar.Visible = value
-        End Set
-    End Property
 
     Public Property ByteProvider As DynamicFileByteProvider
         Get
@@ -77,6 +49,7 @@ Public Class HexBox
         Dim lineCount As Integer = If(provider Is Nothing, 0, (provider.Bytes.Length + BytesPerLine - 1) \ BytesPerLine)
         scrollBar.LargeChange = Math.Max(1, ClientSize.Height \ Font.Height)
         scrollBar.Maximum = Math.Max(0, lineCount - 1)
+        scrollBar.Visible = VScrollBarVisible
     End Sub
 
     Protected Overrides Sub OnPaint(e As PaintEventArgs)
@@ -100,8 +73,8 @@ Public Class HexBox
             chars.Append(If(b >= 32 AndAlso b < 127, ChrW(b), "."c))
         Next
         Dim line As String = hex.ToString().PadRight(BytesPerLine * 3)
-        If showLineInfo Then line = offset.ToString("X8") & "  " & line
-        If showStringView Then line &= " " & chars.ToString()
+        If LineInfoVisible Then line = offset.ToString("X8") & "  " & line
+        If StringViewVisible Then line &= " " & chars.ToString()
         Return line
     End Function
 End Class
