@@ -284,6 +284,7 @@ Public Class Form1
 
             If RadioButton1.Checked Then
                 Try
+                    TryCast(HexBox1.ByteProvider, IDisposable)?.Dispose()
                     ' The second argument opens the file read-only in the hex view.
                     Dim dynamicByteProvider As New DynamicFileByteProvider(fileName, True)
                     HexBox1.ByteProvider = dynamicByteProvider
@@ -665,7 +666,11 @@ Public Class Form1
         Dim nowSec As Integer
         Dim reader As BinaryReader
 
-        reader = New BinaryReader(File.Open(file9, FileMode.Open, FileAccess.Read, FileShare.Read), System.Text.Encoding.Default)
+        Try
+            reader = New BinaryReader(File.Open(file9, FileMode.Open, FileAccess.Read, FileShare.Read), System.Text.Encoding.Default)
+        Catch ex As Exception
+            Return ex.Message
+        End Try
 
         totalLen = reader.BaseStream.Length
         ' Chunk count, computed the same way as in ASCIIrip. The For bound below is read once, so
@@ -679,6 +684,7 @@ Public Class Form1
             nowSec = System.DateTime.Now.TimeOfDay.TotalSeconds
             If (nowSec - StartTime) > 0 Then My.Application.DoEvents()
             If (isCancelled) Then
+                reader.Close()
                 GetFiles = ""
                 part = ""
                 Exit Function
@@ -798,6 +804,7 @@ Public Class Form1
             Loop
             'inner while loop ready
         Next i
+        reader.Close()
 
         For i = 0 To lastIndex
             ' Strips at most one wrapping "\" or "(" in front and one "\", ")" or "," at the end.
@@ -897,7 +904,7 @@ Public Class Form1
 
         For ExportFile = 1 To bsize
             If (System.DateTime.Now.TimeOfDay.TotalSeconds - iStart) > 0 Then My.Application.DoEvents()
-            If isCancelled Then Exit Function
+            If isCancelled Then reader.Close() : Exit Function
             Info = Space(If(ExportFile = bsize, iBytesRead, buffersize))
             Dim buffer As Byte() = New Byte(Info.Length - 1) {}
             iTotalLen = reader.Read(buffer, 0, Info.Length)

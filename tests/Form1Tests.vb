@@ -201,9 +201,15 @@ Public Class Form1Tests
     <Fact>
     Public Sub GetFilesListsTheNamesFoundSortedAndOnce()
         Open()
-        Dim found As String = form.GetFiles(MakeFile("refs.bin", "load C:\Tools\run.exe then readme.txt, (notes.doc) and README.TXT end." & vbNullChar))
-        Assert.Equal({"C:\Tools\run.exe", "notes.doc", "README.TXT"}, Lines(found))
+        Dim refs As String = MakeFile("refs.bin", "load C:\Tools\run.exe then readme.txt, (notes.doc) and README.TXT end." & vbNullChar)
+        Assert.Equal({"C:\Tools\run.exe", "notes.doc", "README.TXT"}, Lines(form.GetFiles(refs)))
+        File.Open(refs, FileMode.Open, FileAccess.ReadWrite, FileShare.None).Dispose()
         Assert.Equal({"[no files]"}, Lines(form.GetFiles(MakeFile("none.txt", "no names here"))))
+        Show(refs)
+        File.Delete(refs)
+        Item("ToolStripMenuItem4").PerformClick()
+        Assert.Contains(refs, Ctl("RichTextBox1").Text)
+        Assert.True(Ctl("lstFiles").Enabled)
     End Sub
 
     <Fact>
