@@ -5,7 +5,7 @@ Imports System.Threading
 
 ''' <summary>
 ''' Main window. The file list is kept in lstFiles and in two 1-based arrays, so list item k maps to
-''' folderNames(k + 1) and folderNames2(k + 1), and slot 0 is never filled. Long jobs run on the UI
+''' filePaths(k + 1) and folderNames(k + 1), and slot 0 is never filled. Long jobs run on the UI
 ''' thread, call DoEvents and poll isCancelled.
 ''' </summary>
 Public Class Form1
@@ -16,16 +16,16 @@ Public Class Form1
     Private isProcessed As Boolean = False
 
     'lijst
-    Private dirName2 As String
+    Private dirName As String
     ''' <summary>
     ''' Full paths, parallel to lstFiles with an offset of one. Form1_Load sets it to one empty
     ''' slot, which addFiles needs before its first Contains call.
     ''' </summary>
-    Private folderNames As String() = Nothing
+    Private filePaths As String() = Nothing
     ''' <summary>
-    ''' Directory of each entry, same indexing as folderNames, shown as the list tooltip.
+    ''' Directory of each entry, same indexing as filePaths, shown as the list tooltip.
     ''' </summary>
-    Private folderNames2 As String() = Nothing
+    Private folderNames As String() = Nothing
     Private ReadOnly wordList As List(Of String) = New List(Of String)()
 
     Private Sub Form1_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
@@ -37,7 +37,7 @@ Public Class Form1
             Exit Sub
         End If
         With My.Settings
-            .dirName = dirName2
+            .dirName = dirName
             .Save()
         End With
         ' Application.Exit raises FormClosing again, with ApplicationExitCall; Mono has no guard
@@ -65,12 +65,12 @@ Public Class Form1
             For Each fileName As String In TfileNames
                 ' The comparison is on the exact full path string, so the same file picked twice
                 ' is skipped.
-                If folderNames.Contains(fileName) Then Continue For
+                If filePaths.Contains(fileName) Then Continue For
                 Dim kFile As FileInfo = New FileInfo(fileName)
+                ReDim Preserve filePaths(fBase + 1)
                 ReDim Preserve folderNames(fBase + 1)
-                ReDim Preserve folderNames2(fBase + 1)
-                folderNames(fBase + 1) = fileName
-                folderNames2(fBase + 1) = kFile.DirectoryName
+                filePaths(fBase + 1) = fileName
+                folderNames(fBase + 1) = kFile.DirectoryName
                 lstFiles.Items.Add(kFile.Name)
                 fBase += 1
             Next
@@ -83,8 +83,8 @@ Public Class Form1
         If MessageBox.Show("Do you want to clear the list?", "Confirmation", MessageBoxButtons.YesNo,
                                        MessageBoxIcon.Question) = DialogResult.Yes Then
             lstFiles.Items.Clear()
+            ReDim filePaths(0)
             ReDim folderNames(0)
-            ReDim folderNames2(0)
         Else
             Exit Sub
         End If
@@ -104,15 +104,15 @@ Public Class Form1
     Private Sub btnFromfolder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFromfolder.Click
         If isBusy Then Exit Sub
         With FolderBrowserDialog1
-            .SelectedPath = dirName2
+            .SelectedPath = dirName
             If .ShowDialog() = DialogResult.OK Then
-                dirName2 = .SelectedPath
+                dirName = .SelectedPath
                 Try
                     ProgressBar1.Visible = True
                     btnStop.Enabled = True
                     isBusy = True
                     isCancelled = False
-                    addFilesFromFolder(dirName2)
+                    addFilesFromFolder(dirName)
                 Finally
                     ProgressBar1.Visible = False
                     btnStop.Enabled = False
@@ -145,7 +145,7 @@ Public Class Form1
     Private Sub btnQuit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnQuit.Click
         If MessageBox.Show("Do you want to exit the application?", "Confirmation", MessageBoxButtons.YesNo,
                                       MessageBoxIcon.Question) = DialogResult.Yes Then
-            My.Settings.dirName = dirName2
+            My.Settings.dirName = dirName
             My.Settings.Save()
             Application.Exit()
         Else
@@ -186,22 +186,22 @@ Public Class Form1
         If lstFiles.SelectedIndex < 0 Then Exit Sub
         If e.Button = MouseButtons.Left Then
             ' Opens the file with the program Windows associates with it.
-            Process.Start(folderNames(lstFiles.SelectedIndex + 1))
+            Process.Start(filePaths(lstFiles.SelectedIndex + 1))
         End If
     End Sub
 
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.Show()
         Me.Focus()
-        dirName2 = My.Settings.dirName
+        dirName = My.Settings.dirName
         RichTextBox1.ContextMenuStrip = ContextMenuStrip1
         ' Same location and size as RichTextBox1, so the two views swap by toggling Visible.
         HexBox1.Location = New Point(190, 60)
         HexBox1.Size = New Point(830, 545)
 
         Dim i As Integer = -1
+        ReDim filePaths(0)
         ReDim folderNames(0)
-        ReDim folderNames2(0)
 
         'load words.ini
         Using reader2 As StreamReader = My.Computer.FileSystem.OpenTextFileReader(Application.StartupPath & "\Words.ini")
@@ -219,8 +219,8 @@ Public Class Form1
         If index <> -1 Then
             If index < lstFiles.Items.Count Then
                 ' The tooltip is set only when the folder changes, not on every mouse move.
-                If ToolTip1.GetToolTip(lstFiles) <> folderNames2(index + 1) Then
-                    ToolTip1.SetToolTip(lstFiles, folderNames2(index + 1))
+                If ToolTip1.GetToolTip(lstFiles) <> folderNames(index + 1) Then
+                    ToolTip1.SetToolTip(lstFiles, folderNames(index + 1))
                 End If
             End If
         End If
@@ -228,7 +228,7 @@ Public Class Form1
 
     Private Sub Start2()
 
-        Dim fileName As String = folderNames(lstFiles.SelectedIndex + 1)
+        Dim fileName As String = filePaths(lstFiles.SelectedIndex + 1)
 
         If Not My.Computer.FileSystem.FileExists(fileName) Then
             MessageBox.Show("File Not Found: " & fileName)
@@ -621,7 +621,7 @@ Public Class Form1
         ToolStripMenuItem7.Enabled = False
         RichTextBox1.SelectionIndent = 10
         RichTextBox1.SelectionRightIndent = 12
-        RichTextBox1.Text = GetFiles(folderNames(lstFiles.SelectedIndex + 1))
+        RichTextBox1.Text = GetFiles(filePaths(lstFiles.SelectedIndex + 1))
         Button10.Visible = False
         ToggleControls(True)
         ToolStripMenuItem3.Enabled = True

@@ -101,7 +101,7 @@ Public Class Form1Tests
         Assert.True(form.Visible)
         Assert.Equal("TextView 1.02", form.Text)
         Assert.Contains("that", CType(Field("wordList").GetValue(form), List(Of String)))
-        Assert.Equal(folder, Field("dirName2").GetValue(form))
+        Assert.Equal(folder, Field("dirName").GetValue(form))
     End Sub
 
     <Fact>
@@ -239,7 +239,7 @@ Public Class Form1Tests
         Assert.True(form.Visible)
         Assert.True(Field("isCancelled").GetValue(form))
         Field("isBusy").SetValue(form, False)
-        Field("dirName2").SetValue(form, folder)
+        Field("dirName").SetValue(form, folder)
         Dim saves As Integer = 0
         Dim counter As SettingsSavingEventHandler =
             Sub()
@@ -260,7 +260,7 @@ Public Class Form1Tests
     <Fact>
     Public Sub ExitAskedAndAnsweredYesSavesTheFolderAndEnds()
         Open()
-        Field("dirName2").SetValue(form, folder)
+        Field("dirName").SetValue(form, folder)
         Assert.Equal({"Confirmation"}, Answer(Sub() Item("btnQuit").PerformClick()))
         Assert.True(form.IsDisposed)
         Settings.Reload()
