@@ -56,13 +56,13 @@ Public Class Form1
         End If
     End Sub
 
-    Private Sub addFiles(ByVal TfileNames As String())
+    Private Sub addFiles(ByVal fileNames As String())
         Try
             ' fBase starts at the current item count, so each new path lands at fBase + 1 and the
             ' offset of one is kept. For example, 3 items fill slots 1 to 3 and the next file goes
             ' to slot 4.
             Dim fBase As Integer = lstFiles.Items.Count
-            For Each fileName As String In TfileNames
+            For Each fileName As String In fileNames
                 ' The comparison is on the exact full path string, so the same file picked twice
                 ' is skipped.
                 If filePaths.Contains(fileName) Then Continue For
@@ -169,7 +169,7 @@ Public Class Form1
 
     Private Sub ConvertFiles()
         isProcessed = True
-        Start2()
+        ShowFile()
         isProcessed = False
     End Sub
 
@@ -204,11 +204,11 @@ Public Class Form1
         ReDim folderNames(0)
 
         'load words.ini
-        Using reader2 As StreamReader = My.Computer.FileSystem.OpenTextFileReader(Application.StartupPath & "\Words.ini")
-            While Not reader2.EndOfStream
-                Dim str2 As String = reader2.ReadLine()
+        Using reader As StreamReader = My.Computer.FileSystem.OpenTextFileReader(Application.StartupPath & "\Words.ini")
+            While Not reader.EndOfStream
+                Dim line As String = reader.ReadLine()
                 ' Lines starting with ";" are comments. Entries are stored in lower case.
-                If Not str2.StartsWith(";") Then wordList.Add(str2.ToLower())
+                If Not line.StartsWith(";") Then wordList.Add(line.ToLower())
             End While
         End Using
 
@@ -226,7 +226,7 @@ Public Class Form1
         End If
     End Sub
 
-    Private Sub Start2()
+    Private Sub ShowFile()
 
         Dim fileName As String = filePaths(lstFiles.SelectedIndex + 1)
 
@@ -433,7 +433,7 @@ Public Class Form1
         Dim iStart As Integer = System.DateTime.Now.TimeOfDay.TotalSeconds
         Dim str As String = RichTextBox1.Text
 
-        Dim wordCounts = CountWords3(str)
+        Dim wordCounts = GetWordCounts(str)
 
         Dim sortedEntries = SortWordCounts(wordCounts)
 
@@ -482,10 +482,10 @@ Public Class Form1
     ''' in Words.ini, has a character above 126 or any digit, or is shorter than 4 characters. For
     ''' example, "test" is kept while "mp3s" and "abc" are dropped.
     ''' </summary>
-    Private Function CountWords3(sText As String) As Dictionary(Of String, Integer)
+    Private Function GetWordCounts(sText As String) As Dictionary(Of String, Integer)
         Dim wordCounts As New Dictionary(Of String, Integer)()
 
-        Dim myArray(128) As Short
+        Dim keepChar(128) As Short
 
         RichTextBox1.Text = "Loading..."
         My.Application.DoEvents()
@@ -495,26 +495,26 @@ Public Class Form1
         sText = Replace(sText, vbNewLine, " ")
 
         For i As Integer = 33 To 47
-            myArray(i) = 0
+            keepChar(i) = 0
         Next
 
         ' Marks # $ % & (35 to 38) to be kept inside words. Every other character in the
         ' punctuation ranges below becomes a space.
-        myArray(35) = 1
-        myArray(36) = 1
-        myArray(37) = 1
-        myArray(38) = 1
+        keepChar(35) = 1
+        keepChar(36) = 1
+        keepChar(37) = 1
+        keepChar(38) = 1
 
         For i As Integer = 58 To 64
-            myArray(i) = 0
+            keepChar(i) = 0
         Next
 
         For i As Integer = 91 To 96
-            myArray(i) = 0
+            keepChar(i) = 0
         Next
 
         For i As Integer = 123 To 126
-            myArray(i) = 0
+            keepChar(i) = 0
         Next
 
         For i As Integer = 0 To &H1F ' wissen van tekens (0 tot 31)
@@ -522,19 +522,19 @@ Public Class Form1
         Next
 
         For i As Integer = 33 To 47 'wissen van leestekens
-            If myArray(i) = 0 Then sText = Replace(sText, Chr(i), " ")
+            If keepChar(i) = 0 Then sText = Replace(sText, Chr(i), " ")
         Next
 
         For i As Integer = 58 To 64 'wissen van leestekens
-            If myArray(i) = 0 Then sText = Replace(sText, Chr(i), " ")
+            If keepChar(i) = 0 Then sText = Replace(sText, Chr(i), " ")
         Next
 
         For i As Integer = 91 To 96 'wissen van leestekens
-            If myArray(i) = 0 Then sText = Replace(sText, Chr(i), " ")
+            If keepChar(i) = 0 Then sText = Replace(sText, Chr(i), " ")
         Next
 
         For i As Integer = 123 To 126 'wissen van leestekens
-            If myArray(i) = 0 Then sText = Replace(sText, Chr(i), " ")
+            If keepChar(i) = 0 Then sText = Replace(sText, Chr(i), " ")
         Next
 
 
@@ -638,7 +638,7 @@ Public Class Form1
     ''' "\" and then around ".". The names found are cleaned, made unique without regard to case,
     ''' and sorted.
     ''' </summary>
-    Public Function GetFiles(ByVal file9 As String) As String
+    Public Function GetFiles(ByVal fileName As String) As String
         Dim i As Integer
         Dim j As Integer
         Dim hasAlnum As Short
@@ -667,7 +667,7 @@ Public Class Form1
         Dim reader As BinaryReader
 
         Try
-            reader = New BinaryReader(File.Open(file9, FileMode.Open, FileAccess.Read, FileShare.Read), System.Text.Encoding.Default)
+            reader = New BinaryReader(File.Open(fileName, FileMode.Open, FileAccess.Read, FileShare.Read), System.Text.Encoding.Default)
         Catch ex As Exception
             Return ex.Message
         End Try
@@ -864,7 +864,7 @@ Public Class Form1
     ''' Keeps runs of printable characters (32 to 126) plus CR and LF that are longer than 4
     ''' characters, one run per line. For example, "abcde" is kept and "abcd" is dropped.
     ''' </summary>
-    Private Function ASCIIrip(ByVal file9 As String) As String
+    Private Function ASCIIrip(ByVal fileName As String) As String
         Dim txt As String = ""
         Dim alttext As String = ""
 
@@ -885,29 +885,29 @@ Public Class Form1
             .WordWrap = True
         End With
 
-        Dim reader As BinaryReader = New BinaryReader(File.Open(file9, FileMode.Open, FileAccess.Read, FileShare.Read), System.Text.Encoding.Default)
+        Dim reader As BinaryReader = New BinaryReader(File.Open(fileName, FileMode.Open, FileAccess.Read, FileShare.Read), System.Text.Encoding.Default)
         Dim InFileLen As Integer = reader.BaseStream.Length
         Const buffersize As Integer = 10000
-        Dim bsize As Integer
+        Dim chunkCount As Integer
         Dim Info As String
-        Dim iBytesRead As Integer
-        Dim ExportFile As Integer
-        Dim iTotalLen As Integer
+        Dim lastChunkLength As Integer
+        Dim chunkIndex As Integer
+        Dim bytesRead As Integer
         ' Short holds positions up to 32767, which covers one 10000-character chunk.
         Dim I As Short
 
         ' Number of 10000-byte chunks, the last one holding the remainder. For example, 25000
         ' bytes gives 3 chunks of 10000, 10000 and 5000. An exact multiple such as 20000 gives a
         ' final chunk of 0 bytes.
-        bsize = InFileLen \ buffersize + 1
-        iBytesRead = InFileLen Mod buffersize
+        chunkCount = InFileLen \ buffersize + 1
+        lastChunkLength = InFileLen Mod buffersize
 
-        For ExportFile = 1 To bsize
+        For chunkIndex = 1 To chunkCount
             If (System.DateTime.Now.TimeOfDay.TotalSeconds - iStart) > 0 Then My.Application.DoEvents()
             If isCancelled Then reader.Close() : Exit Function
-            Info = Space(If(ExportFile = bsize, iBytesRead, buffersize))
+            Info = Space(If(chunkIndex = chunkCount, lastChunkLength, buffersize))
             Dim buffer As Byte() = New Byte(Info.Length - 1) {}
-            iTotalLen = reader.Read(buffer, 0, Info.Length)
+            bytesRead = reader.Read(buffer, 0, Info.Length)
             Info = System.Text.Encoding.Default.GetString(buffer)
 
             ' txt is not reset between chunks, so a run that crosses a chunk boundary stays whole.
@@ -922,7 +922,7 @@ Public Class Form1
                     txt = ""
                 End If
             Next I
-        Next ExportFile
+        Next chunkIndex
 
         If Len(txt) > 4 Then
             alttext = alttext & txt & vbCrLf
