@@ -197,9 +197,8 @@ Public Class Form1
         RichTextBox1.ContextMenuStrip = ContextMenuStrip1
         ' Same location and size as RichTextBox1, so the two views swap by toggling Visible.
         HexBox1.Location = New Point(190, 60)
-        HexBox1.Size = New Point(830, 545)
+        HexBox1.Size = New Size(830, 545)
 
-        Dim i As Integer = -1
         ReDim filePaths(0)
         ReDim folderNames(0)
 
@@ -364,7 +363,7 @@ Public Class Form1
     End Sub
 
     Private Sub TextBox1_KeyDown(sender As Object, e As KeyEventArgs) Handles TextBox1.KeyDown
-        If e.KeyValue = 13 Then
+        If e.KeyCode = Keys.Enter Then
             PrepareSearch()
         End If
     End Sub
@@ -430,14 +429,12 @@ Public Class Form1
     End Sub
 
     Function CountWords() As String
-        Dim iStart As Integer = System.DateTime.Now.TimeOfDay.TotalSeconds
         Dim str As String = RichTextBox1.Text
 
         Dim wordCounts = GetWordCounts(str)
 
         Dim sortedEntries = SortWordCounts(wordCounts)
 
-        Dim sResult As String
         Dim content As StringBuilder = New StringBuilder()
 
         ' Counter and interval for event handling
@@ -458,13 +455,11 @@ Public Class Form1
             End If
 
             If isCancelled Then
-                sResult = "Cancelled!"
                 Exit For
             End If
         Next
 
-        sResult = content.ToString
-        CountWords = sResult
+        CountWords = content.ToString
         btnStop.Visible = True
     End Function
 
@@ -686,7 +681,6 @@ Public Class Form1
             If (isCancelled) Then
                 reader.Close()
                 GetFiles = ""
-                part = ""
                 Exit Function
             End If
             info = Space(10000)
